@@ -68,6 +68,7 @@ Public Class NetworkThread
         SearchResult.Clear()
         Try
             Dim UDP As New UdpClient
+            UDP.EnableBroadcast = True
             Dim SendBytes As Byte() = {0, 0, 0, &HF4}
             UDP.Send(SendBytes, 4, BroadcastAddress, 30718)
             UDP.Client.ReceiveTimeout = 1000
