@@ -66,8 +66,9 @@ Public Class NetworkThread
     Private Shared Sub SearchRoutine()
         _Status = NetworkThreadStatusEnum.Search1
         SearchResult.Clear()
+        Dim UDP As UdpClient = Nothing
         Try
-            Dim UDP As New UdpClient
+            UDP = New UdpClient
             UDP.EnableBroadcast = True
             Dim SendBytes As Byte() = {0, 0, 0, &HF4}
             UDP.Send(SendBytes, 4, BroadcastAddress, 30718)
@@ -173,6 +174,7 @@ Public Class NetworkThread
             _Status = NetworkThreadStatusEnum.SearchFinished
         Catch ex As Exception
             ' Reached when a send fails. Addresses found before the failure stay in SearchResult.
+            If UDP IsNot Nothing Then UDP.Close()
             _Status = NetworkThreadStatusEnum.SearchFailed
         End Try
         _ThreadRunning = False
@@ -306,16 +308,19 @@ Public Class NetworkThread
             Dim S As New TcpClient(TargetAddress, 10001)
             S.ReceiveTimeout = timeout
             Dim MS As NetworkStream = S.GetStream
-            Bytes = Encoding.ASCII.GetBytes("R+SE")
-            MS.Write(Bytes, 0, 4)
-            MS.Flush()
-            Thread.Sleep(100)
-            Bytes = New Byte(3) {}
-            BytesToRead = 0
             Try
-                ' The reply may arrive in pieces, so reading goes on until all four bytes are in.
+                Bytes = Encoding.ASCII.GetBytes("R+SE")
+                MS.Write(Bytes, 0, 4)
+                MS.Flush()
+                Thread.Sleep(100)
+                Bytes = New Byte(3) {}
+                BytesToRead = 0
+                ' The reply may arrive in pieces, so reading goes on until all four bytes are in
+                ' or the player closes the connection.
                 Do Until BytesToRead >= 4
-                    BytesToRead += MS.Read(Bytes, BytesToRead, 4 - BytesToRead)
+                    Dim BytesRead As Integer = MS.Read(Bytes, BytesToRead, 4 - BytesToRead)
+                    If BytesRead = 0 Then Exit Do
+                    BytesToRead += BytesRead
                 Loop
             Finally
                 MS.Close()
@@ -336,16 +341,18 @@ Public Class NetworkThread
             ' The write reply may take up to 30 s, much longer than the set-mode query allows.
             S.ReceiveTimeout = 30000
             Dim MS As NetworkStream = S.GetStream
-            ' RegisterBytes must be set before StartRegisterThread. If it is Nothing, the
-            ' exception is caught and the write reports failure.
-            MS.Write(RegisterBytes, 0, RegisterBytes.Length)
-            MS.Flush()
-            Thread.Sleep(100)
-            Bytes = New Byte(3) {}
-            BytesToRead = 0
             Try
+                ' RegisterBytes must be set before StartRegisterThread. If it is Nothing, the
+                ' exception is caught and the write reports failure.
+                MS.Write(RegisterBytes, 0, RegisterBytes.Length)
+                MS.Flush()
+                Thread.Sleep(100)
+                Bytes = New Byte(3) {}
+                BytesToRead = 0
                 Do Until BytesToRead >= 4
-                    BytesToRead += MS.Read(Bytes, BytesToRead, 4 - BytesToRead)
+                    Dim BytesRead As Integer = MS.Read(Bytes, BytesToRead, 4 - BytesToRead)
+                    If BytesRead = 0 Then Exit Do
+                    BytesToRead += BytesRead
                 Loop
             Finally
                 MS.Close()

@@ -60,6 +60,37 @@ Public Class PlayerTests
     End Sub
 
     <Fact>
+    Public Sub ShortReplyAndCloseFailsTheStepInsteadOfHanging()
+        ' A player that answers the first R+SE, then sends two bytes and closes
+        StandIn.Stop()
+        Dim listener As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 10001)
+        listener.Start()
+        Dim answered As Boolean = False
+        Dim th As New Thread(
+            Sub()
+                Try
+                    Do
+                        Using client As Net.Sockets.TcpClient = listener.AcceptTcpClient()
+                            Dim buffer(4095) As Byte
+                            client.GetStream().Read(buffer, 0, buffer.Length)
+                            client.GetStream().Write(Text.Encoding.ASCII.GetBytes(If(answered, "R+", "R+OK")), 0, If(answered, 2, 4))
+                            answered = True
+                        End Using
+                    Loop
+                Catch ex As Exception
+                End Try
+            End Sub)
+        th.IsBackground = True
+        th.Start()
+        Register("127.0.0.1", "<RSSSetUpper />")
+        Assert.Equal(NetworkThreadStatusEnum.RegisterWriteFailed, WaitForEnd())
+        NetworkThread.ContinueRequested = True
+        ' The reboot counts as done once the set-mode query no longer gets R+OK
+        Assert.Equal(NetworkThreadStatusEnum.RegisterFinished, WaitForEnd())
+        listener.Stop()
+    End Sub
+
+    <Fact>
     Public Sub RegisterWithNoPlayerFailsToSetMode()
         Register("127.0.0.2", "<RSSSetUpper />")
         Assert.Equal(NetworkThreadStatusEnum.RegisterSetModeInFailed, WaitForEnd())
