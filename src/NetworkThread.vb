@@ -73,7 +73,7 @@ Public Class NetworkThread
             Dim SendBytes As Byte() = {0, 0, 0, &HF4}
             UDP.Send(SendBytes, 4, BroadcastAddress, 30718)
             UDP.Client.ReceiveTimeout = 1000
-            Dim RevBytes As Byte()
+            Dim ReceivedBytes As Byte()
             Dim EndPoint As System.Net.IPEndPoint = Nothing
             Do While (True)
                 If CancelRequested Then
@@ -82,10 +82,10 @@ Public Class NetworkThread
                     Return
                 End If
                 Try
-                    RevBytes = UDP.Receive(EndPoint)
+                    ReceivedBytes = UDP.Receive(EndPoint)
                     ' Only replies with this four-byte header are listed. A reply shorter than
                     ' four bytes throws and ends this pass, just as a timeout does.
-                    If (RevBytes(0) = 0 AndAlso RevBytes(1) = 0 AndAlso RevBytes(2) = 0 AndAlso RevBytes(3) = &HF5) Then
+                    If (ReceivedBytes(0) = 0 AndAlso ReceivedBytes(1) = 0 AndAlso ReceivedBytes(2) = 0 AndAlso ReceivedBytes(3) = &HF5) Then
                         Dim N As String = EndPoint.Address.ToString
                         ' An address already found is blanked, so each player appears once across
                         ' all three passes.
@@ -118,8 +118,8 @@ Public Class NetworkThread
                     Return
                 End If
                 Try
-                    RevBytes = UDP.Receive(EndPoint)
-                    If (RevBytes(0) = 0 AndAlso RevBytes(1) = 0 AndAlso RevBytes(2) = 0 AndAlso RevBytes(3) = &HF5) Then
+                    ReceivedBytes = UDP.Receive(EndPoint)
+                    If (ReceivedBytes(0) = 0 AndAlso ReceivedBytes(1) = 0 AndAlso ReceivedBytes(2) = 0 AndAlso ReceivedBytes(3) = &HF5) Then
                         Dim N As String = EndPoint.Address.ToString
                         For Each S As String In SearchResult
                             If N = S Then
@@ -146,8 +146,8 @@ Public Class NetworkThread
                     Return
                 End If
                 Try
-                    RevBytes = UDP.Receive(EndPoint)
-                    If (RevBytes(0) = 0 AndAlso RevBytes(1) = 0 AndAlso RevBytes(2) = 0 AndAlso RevBytes(3) = &HF5) Then
+                    ReceivedBytes = UDP.Receive(EndPoint)
+                    If (ReceivedBytes(0) = 0 AndAlso ReceivedBytes(1) = 0 AndAlso ReceivedBytes(2) = 0 AndAlso ReceivedBytes(3) = &HF5) Then
                         Dim N As String = EndPoint.Address.ToString
                         For Each S As String In SearchResult
                             If N = S Then
