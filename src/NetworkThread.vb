@@ -183,8 +183,8 @@ Public Class NetworkThread
     Private Shared Sub RegisterRoutine()
         _Status = NetworkThreadStatusEnum.RegisterSetModeIn
         ' set mode in
-        Dim Ret As Boolean, iRet As Integer = 0
-        Do While iRet <= 2
+        Dim Ret As Boolean, Attempt As Integer = 0
+        Do While Attempt <= 2
 
             If CancelRequested Then
                 _ThreadRunning = False
@@ -192,10 +192,10 @@ Public Class NetworkThread
             End If
             _SetModeIn()
             Thread.Sleep(3600)
-            ' At most three attempts (iRet 0, 1, 2). Each one costs about 1.4 s of sends, a 3.6 s
+            ' At most three attempts (Attempt 0, 1, 2). Each one costs about 1.4 s of sends, a 3.6 s
             ' wait and up to 3 s for the reply, so roughly 8 s per attempt before the final retry.
             If _IsInSetMode(3000) Then Ret = True : Exit Do
-            iRet += 1
+            Attempt += 1
         Loop
         ' retry after a while if failed
         If Not Ret Then
@@ -238,8 +238,8 @@ Public Class NetworkThread
         ' reboot
         _Status = NetworkThreadStatusEnum.RegisterReboot
         Ret = False
-        iRet = 0
-        Do While iRet <= 2
+        Attempt = 0
+        Do While Attempt <= 2
             If CancelRequested Then
                 _ThreadRunning = False
                 Return
@@ -250,7 +250,7 @@ Public Class NetworkThread
             ' False from _IsInSetMode means success here. The 1 s timeout keeps each check short.
             If Not _IsInSetMode(1000) Then Ret = True : Exit Do
             Thread.Sleep(1000)
-            iRet += 1
+            Attempt += 1
         Loop
         ' retry after a while if failed
         If Not Ret Then
