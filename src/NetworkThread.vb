@@ -304,7 +304,7 @@ Public Class NetworkThread
     ''' </summary>
     Private Shared Function _IsInSetMode(Optional ByVal timeout As Integer = 3000)
         Try
-            Dim Bytes As Byte(), BytesToRead As Integer
+            Dim Bytes As Byte(), TotalRead As Integer
             Dim S As New TcpClient(TargetAddress, 10001)
             S.ReceiveTimeout = timeout
             Dim MS As NetworkStream = S.GetStream
@@ -314,13 +314,13 @@ Public Class NetworkThread
                 MS.Flush()
                 Thread.Sleep(100)
                 Bytes = New Byte(3) {}
-                BytesToRead = 0
+                TotalRead = 0
                 ' The reply may arrive in pieces, so reading goes on until all four bytes are in
                 ' or the player closes the connection.
-                Do Until BytesToRead >= 4
-                    Dim BytesRead As Integer = MS.Read(Bytes, BytesToRead, 4 - BytesToRead)
+                Do Until TotalRead >= 4
+                    Dim BytesRead As Integer = MS.Read(Bytes, TotalRead, 4 - TotalRead)
                     If BytesRead = 0 Then Exit Do
-                    BytesToRead += BytesRead
+                    TotalRead += BytesRead
                 Loop
             Finally
                 MS.Close()
@@ -336,7 +336,7 @@ Public Class NetworkThread
 
     Private Shared Function _Write()
         Try
-            Dim Bytes As Byte(), BytesToRead As Integer
+            Dim Bytes As Byte(), TotalRead As Integer
             Dim S As New TcpClient(TargetAddress, 10001)
             ' The write reply may take up to 30 s, much longer than the set-mode query allows.
             S.ReceiveTimeout = 30000
@@ -348,11 +348,11 @@ Public Class NetworkThread
                 MS.Flush()
                 Thread.Sleep(100)
                 Bytes = New Byte(3) {}
-                BytesToRead = 0
-                Do Until BytesToRead >= 4
-                    Dim BytesRead As Integer = MS.Read(Bytes, BytesToRead, 4 - BytesToRead)
+                TotalRead = 0
+                Do Until TotalRead >= 4
+                    Dim BytesRead As Integer = MS.Read(Bytes, TotalRead, 4 - TotalRead)
                     If BytesRead = 0 Then Exit Do
-                    BytesToRead += BytesRead
+                    TotalRead += BytesRead
                 Loop
             Finally
                 MS.Close()
