@@ -92,7 +92,8 @@ Public Class PlayerTests
 
     <Fact>
     Public Sub RegisterWithNoPlayerFailsToSetMode()
-        Register("127.0.0.2", "<RSSSetUpper />")
+        StandIn.Stop()
+        Register("127.0.0.1", "<RSSSetUpper />")
         Assert.Equal(NetworkThreadStatusEnum.RegisterSetModeInFailed, WaitForEnd())
     End Sub
 
